@@ -348,8 +348,8 @@ Public Class MainForm
             elem(i).prob = i1
 
             For j = 0 To 部材種情報.JMAX(i1)
-                elem(i).set_補修name(j, dv政策(j)(3))
-                elem(i).set_cost(j, dv政策(j)(4))
+                elem(i).補修name(j) = dv政策(j)(3)
+                elem(i).cost(j) = dv政策(j)(4)
                 ' Sheet state numbers are 1-based and are stored 0-based.
                 elem(i)(j) = dv政策(j)(5) - 1
             Next
@@ -410,12 +410,12 @@ Public Class MainForm
                         ' First pass: the value of repairing state j is its cost plus the
                         ' discounted column-2 policy value of its post-repair state. Example:
                         ' SocialRate 0.04 gives retu of about 0.9615.
-                        .set_LCC(j, .get_cost(j) + retu * LCC_tmp(elem(i)(j))) '現在価値への割引
+                        .LCC(j) = .cost(j) + retu * LCC_tmp(elem(i)(j)) '現在価値への割引
                     Next
                     For j = 0 To .MAXJ
                         ' A state with zero repair cost scores 0; such states are never
                         ' candidates in 優先順位付け.
-                        If .get_cost(j) = 0 Then
+                        If .cost(j) = 0 Then
                             LCC(j) = 0
                         Else
                             r = 0
@@ -424,17 +424,17 @@ Public Class MainForm
                             ' Subtracting the first-pass value of repairing now and dividing
                             ' by today's cost gives the ranking score.
                             For j2 = j To .MAXJ
-                                r = r + pi(.prob, j, j2) * (.get_cost(j2) + retu * .get_LCC(elem(i)(j2)))
+                                r = r + pi(.prob, j, j2) * (.cost(j2) + retu * .LCC(elem(i)(j2)))
                             Next
                             r = retu * r
-                            LCC(j) = (r - .get_LCC(elem(i)(j))) / .get_cost(j)   'bcの現在価値への割引
+                            LCC(j) = (r - .LCC(elem(i)(j))) / .cost(j)   'bcの現在価値への割引
                         End If
                     Next
                     ' Scores are collected in LCC() and copied only afterwards, because the
                     ' loop above still reads the first-pass values of other states through
-                    ' get_LCC.
+                    ' LCC.
                     For j = 0 To .MAXJ
-                        .set_LCC(j, LCC(j))
+                        .LCC(j) = LCC(j)
                     Next
                 End With
             Next
@@ -452,7 +452,7 @@ Public Class MainForm
                     ' Only states below MAXJ get a score, because elements at MAXJ are placed
                     ' ahead of the sort in 優先順位付け.
                     For k = 0 To .MAXJ - 1
-                        .set_LCC(k, minj - dv政策(k)(2) + 1)
+                        .LCC(k) = minj - dv政策(k)(2) + 1
                     Next
                 End With
             Next
@@ -615,8 +615,8 @@ Public Class MainForm
                     If .実施 Then
                         ' The cost is read at the pre-repair rank, so this must come before
                         ' the rank is replaced below.
-                        zitu_cost(i1) = zitu_cost(i1) + .get_cost(.rank)
-                        sum_cost = sum_cost + .get_cost(.rank)
+                        zitu_cost(i1) = zitu_cost(i1) + .cost(.rank)
+                        sum_cost = sum_cost + .cost(.rank)
 
                         zitu_num(i1) = zitu_num(i1) + 1
                         sum_zitu = sum_zitu + 1
@@ -693,7 +693,7 @@ Public Class MainForm
         defl = 対象箇所数
         For i = 0 To Nindex
             With elem(i)
-                If (.rank <> .MAXJ) And (.get_cost(.rank) <> 0) Then
+                If (.rank <> .MAXJ) And (.cost(.rank) <> 0) Then
                     対象箇所(対象箇所数) = i
                     .候補 = True
                     対象箇所数 = 対象箇所数 + 1
@@ -708,7 +708,7 @@ Public Class MainForm
         ' indexes from defl on.
         For j = defl To 対象箇所数 - 1
             i = 対象箇所(j)
-            bc(j) = elem(i).get_LCC(elem(i).rank)
+            bc(j) = elem(i).LCC(elem(i).rank)
         Next
 
         'iplace, bcを入れ替えながら，降順に並べる
@@ -753,7 +753,7 @@ Public Class MainForm
         For j = 0 To 候補数 - 1
             i = 対象(j)
             With elem(i)
-                cost1 = .get_cost(.rank) '費用だけ抜き出す
+                cost1 = .cost(.rank) '費用だけ抜き出す
                 If cost1 <= 予算 Then
                     .実施 = True
                     実施数 = 実施数 + 1
@@ -783,7 +783,7 @@ Public Class MainForm
         temprow("順位") = 実施数
         temprow("部材名") = temp.kind
         temprow("健全度") = temp.rank + 1
-        temprow("工法") = temp.get_補修name(temp.rank)
+        temprow("工法") = temp.補修name(temp.rank)
         temprow("費用") = 費用
 
         temp = Nothing
