@@ -189,6 +189,7 @@ Public Class MainForm
             'アダプタオブジェクトにコマンドオブジェクトを設定
             MyAdapter.SelectCommand = MyCommand
             'データセットにデータを格納
+            If Bds.Tables.Contains("Rank") Then Bds.Tables.Remove("Rank")
             MyAdapter.Fill(Bds, "Rank")
 
         Catch ex As Exception

@@ -18,6 +18,7 @@ Friend Module UI
         For Each answer In answers
             replies.Enqueue(answer)
         Next
+        answered.RemoveWhere(Function(shown) Not shown.Visible)
         Ticker.Start()
         target.PerformClick()
         Application.DoEvents()
@@ -37,7 +38,7 @@ Friend Module UI
                     Dim reply = CStr(replies.Dequeue())
                     dialog.Controls.OfType(Of Button).First(Function(b) b.Text = reply).PerformClick()
                 Else
-                    dialog.Controls.OfType(Of ComboBox).First(Function(c) c.Text = "").Text = CStr(replies.Dequeue())
+                    dialog.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = CStr(replies.Dequeue())
                     dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
                 End If
             End If
@@ -64,4 +65,11 @@ Friend Module UI
         Application.DoEvents()
         Ticker.Stop()
     End Sub
+End Module
+
+''' <summary>Reads a private field of the program, for what the window does not show.</summary>
+Friend Module Inside
+    Friend Function Field(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(owner)
+    End Function
 End Module

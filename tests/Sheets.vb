@@ -1,0 +1,44 @@
+Imports NPOI.HSSF.UserModel
+
+''' <summary>The input sheets that the tests load, written as .xls files as a user would have them.</summary>
+Friend Module Sheets
+    ''' <summary>Policy A has three states, policy B two; B's rows leave the third probability empty.</summary>
+    Friend ReadOnly Policy As String() = {
+        "政策,状態,値,工法,費用,補修後,P1,P2,P3",
+        "A,1,1,点検,0,1,0.5,0.5,0",
+        "A,2,2,補修,100,1,0,0.5,0.5",
+        "A,3,3,更新,300,1,0,0,1",
+        "B,1,1,点検,0,1,0.8,0.2",
+        "B,2,2,補修,50,1,0,1"}
+    ''' <summary>Three members of kind 桁 (policy A) and two of kind 床版 (policy B).</summary>
+    Friend ReadOnly Condition As String() = {
+        "部材,健全度,最悪,政策",
+        "桁,1,1,A",
+        "桁,2,2,A",
+        "床版,1,1,B",
+        "桁,3,3,A",
+        "床版,2,2,B"}
+
+    ''' <summary>Writes Sheet1 of a new .xls: one comma-separated line a row, numbers as numeric cells.</summary>
+    Friend Function Xls(ByVal ParamArray lines() As String) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        Dim book As New HSSFWorkbook
+        Dim sheet = book.CreateSheet("Sheet1")
+        For r = 0 To lines.Length - 1
+            Dim row = sheet.CreateRow(r)
+            Dim cells = lines(r).Split(","c)
+            For c = 0 To cells.Length - 1
+                Dim number As Double
+                If Double.TryParse(cells(c), number) Then
+                    row.CreateCell(c).SetCellValue(number)
+                ElseIf cells(c) <> "" Then
+                    row.CreateCell(c).SetCellValue(cells(c))
+                End If
+            Next
+        Next
+        Using file = IO.File.Create(path)
+            book.Write(file)
+        End Using
+        Return path
+    End Function
+End Module
