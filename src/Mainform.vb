@@ -446,6 +446,7 @@ Public Class MainForm
             filter = dv政策.Table.Columns(2).ColumnName
             dv政策.Sort = filter & " DESC"
             minj = dv政策(0)(2)   'A^の最大値
+            dv政策.Sort = ""
             For i = 0 To Nindex
                 With elem(i)
                     filter = dv政策.Table.Columns(0).ColumnName
@@ -1368,7 +1369,7 @@ Public Class MainForm
             kasyo(i, 1) = gj_sum(i) - zitu_sum(i)    ' 修繕もれ箇所
             kasyo(i, 0) = zitu_sum(i)           ' 実施箇所
             If gj_sum(i) = 0 Then
-                rate(i) = 1
+                rate(i) = 100
             Else
                 rate(i) = zitu_sum(i) / gj_sum(i) * 100
             End If

@@ -10,6 +10,19 @@ Friend Module Sheets
         "A,3,3,更新,300,1,0,0,1",
         "B,1,1,点検,0,1,0.8,0.2",
         "B,2,2,補修,50,1,0,1"}
+    ''' <summary>
+    ''' Every member keeps its state from year to year, so a run's outcome is exact. Repairs cost
+    ''' 100 and 300 yen (A) and 50 and 200 yen (B); LCC ranks A's state-2 repair above B's, 重要度
+    ''' the other way round (B's states have the smaller values).
+    ''' </summary>
+    Friend ReadOnly Steady As String() = {
+        "政策,状態,値,工法,費用,補修後,P1,P2,P3",
+        "A,1,1,点検,0,1,1,0,0",
+        "A,2,2,補修,100,1,0,1,0",
+        "A,3,3,更新,300,1,0,0,1",
+        "B,1,1,点検,0,1,1,0,0",
+        "B,2,1,補修,50,1,0,1,0",
+        "B,3,1,更新,200,1,0,0,1"}
     ''' <summary>Three members of kind 桁 (policy A) and two of kind 床版 (policy B).</summary>
     Friend ReadOnly Condition As String() = {
         "部材,健全度,最悪,政策",
