@@ -1,9 +1,14 @@
 ''' <summary>Steps 1 to 3 on the steady sheets, and the run and output steps, as a user clicks them.</summary>
 Friend Module Steps
-    Friend Function Ready(ByVal budget As Integer, Optional ByVal method As String = "LCC") As MainForm
+    Friend Function Loaded() As MainForm
         Dim form = UI.Start()
         UI.Click(form.bt_InputStrategy, Xls(Steady))
         UI.Click(form.bt_InputRankState, Xls(Sheets.Condition))
+        Return form
+    End Function
+
+    Friend Function Ready(ByVal budget As Integer, Optional ByVal method As String = "LCC") As MainForm
+        Dim form = Loaded()
         SetConditions(form, budget, method)
         Return form
     End Function
@@ -45,9 +50,7 @@ End Module
 Public Class RunTests
     <Fact>
     Sub DecideCopiesTheFieldsAndRanksAndCancelKeepsThem()
-        Dim form = UI.Start()
-        UI.Click(form.bt_InputStrategy, Xls(Steady))
-        UI.Click(form.bt_InputRankState, Xls(Sheets.Condition))
+        Dim form = Loaded()
         Dim defaults As String() = Nothing
         UI.Click(form.bt_Condition, New Action(Of Form)(
             Sub(dialog)

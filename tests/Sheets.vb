@@ -32,9 +32,22 @@ Friend Module Sheets
         "桁,3,3,A",
         "床版,2,2,B"}
 
+    ''' <summary>A path in the temporary folder where no file is yet.</summary>
+    Friend Function NewPath() As String
+        Return IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+    End Function
+
+    ''' <summary>The sheet names of an .xls, in order.</summary>
+    Friend Function SheetNames(ByVal path As String) As String()
+        Using file = IO.File.OpenRead(path)
+            Dim book As New HSSFWorkbook(file)
+            Return Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetName(i)).ToArray()
+        End Using
+    End Function
+
     ''' <summary>Writes Sheet1 of a new .xls: one comma-separated line a row, numbers as numeric cells.</summary>
     Friend Function Xls(ByVal ParamArray lines() As String) As String
-        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xls")
+        Dim path = NewPath()
         Dim book As New HSSFWorkbook
         Dim sheet = book.CreateSheet("Sheet1")
         For r = 0 To lines.Length - 1

@@ -22,7 +22,9 @@ Friend Module UI
         Ticker.Start()
         target.PerformClick()
         Application.DoEvents()
-        Assert.Empty(replies)
+        Dim unused = replies.Count
+        replies.Clear()
+        Assert.True(unused = 0, "unanswered replies; messages: " & String.Join(" | ", Messages))
     End Sub
 
     Private Sub Tick() Handles Ticker.Tick
@@ -33,7 +35,8 @@ Friend Module UI
                 If replies.Count = 0 Then
                     dialog.Close()
                 ElseIf TypeOf replies.Peek() Is Action(Of Form) Then
-                    CType(replies.Dequeue(), Action(Of Form))(dialog)
+                    ' Posted, not called: the timer does not tick again until this handler returns.
+                    dialog.BeginInvoke(replies.Dequeue(), dialog)
                 ElseIf text IsNot Nothing Then
                     Dim reply = CStr(replies.Dequeue())
                     dialog.Controls.OfType(Of Button).First(Function(b) b.Text = reply).PerformClick()
