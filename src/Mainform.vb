@@ -433,7 +433,7 @@ Public Class MainForm
                     Next
                     ' Scores are collected in LCC() and copied only afterwards, because the
                     ' loop above still reads the first-pass values of other states through
-                    ' LCC.
+                    ' the LCC property.
                     For j = 0 To .MAXJ
                         .LCC(j) = LCC(j)
                     Next

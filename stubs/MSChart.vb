@@ -22,11 +22,9 @@ Namespace MSChart20Lib
         VtChAxisIdY2
     End Enum
     Public Enum VtOrientation
-        VtOrientationHorizontal
         VtOrientationVertical
     End Enum
     Public Enum VtHorizontalAlignment
-        VtHorizontalAlignmentLeft
         VtHorizontalAlignmentCenter
     End Enum
 
@@ -105,18 +103,12 @@ Namespace MSChart20Lib
     Public Class DataGrid
         Friend ColumnLabels(0) As String
         Friend RowLabels(0) As String
-        Public Property ColumnLabel(ByVal column As Integer, ByVal level As Integer) As String
-            Get
-                Return ColumnLabels(column - 1)
-            End Get
+        Public WriteOnly Property ColumnLabel(ByVal column As Integer, ByVal level As Integer) As String
             Set(ByVal value As String)
                 ColumnLabels(column - 1) = value
             End Set
         End Property
-        Public Property RowLabel(ByVal row As Integer, ByVal level As Integer) As String
-            Get
-                Return RowLabels(row - 1)
-            End Get
+        Public WriteOnly Property RowLabel(ByVal row As Integer, ByVal level As Integer) As String
             Set(ByVal value As String)
                 RowLabels(row - 1) = value
             End Set
