@@ -10,6 +10,22 @@ Public Class LoadTests
     End Sub
 
     <Fact>
+    Sub PolicyWorkbookWithoutSheet1ShowsTheErrorAndStaysAtStep1()
+        Dim path = NewPath()
+        Dim book As New NPOI.HSSF.UserModel.HSSFWorkbook
+        book.CreateSheet("Other")
+        Using file = IO.File.Create(path)
+            book.Write(file)
+        End Using
+        Dim form = UI.Start()
+        UI.Click(form.bt_InputStrategy, path, "OK")
+        Assert.Contains("Sheet1", UI.Messages.Single())
+        Assert.True(form.bt_InputStrategy.Enabled)
+        Assert.False(form.bt_InputRankState.Enabled)
+        UI.Close(form)
+    End Sub
+
+    <Fact>
     Sub ConditionSheetDerivesKindsCountsStatesAndTransitions()
         Dim form = UI.Start()
         UI.Click(form.bt_InputStrategy, Xls(Policy))
