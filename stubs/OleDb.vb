@@ -35,6 +35,7 @@ Namespace Global.System.Data.OleDb
 
             Dim header = sheet.GetRow(0)
             Dim columns = If(header Is Nothing, 0, CInt(header.LastCellNum))
+            Dim names = Enumerable.Range(0, columns).Select(Function(c) header.GetCell(c).ToString()).ToArray()
             Dim cells As New Collections.Generic.List(Of Object())
             For r = 1 To sheet.LastRowNum
                 Dim row = sheet.GetRow(r)
@@ -48,16 +49,15 @@ Namespace Global.System.Data.OleDb
 
             Dim table = If(dataSet.Tables.Contains(srcTable), dataSet.Tables(srcTable), dataSet.Tables.Add(srcTable))
             For c = 0 To columns - 1
-                Dim name = header.GetCell(c).ToString()
-                If Not table.Columns.Contains(name) Then
+                If Not table.Columns.Contains(names(c)) Then
                     Dim numeric = cells.All(Function(v) v(c) Is DBNull.Value OrElse TypeOf v(c) Is Double)
-                    table.Columns.Add(name, If(numeric, GetType(Double), GetType(String)))
+                    table.Columns.Add(names(c), If(numeric, GetType(Double), GetType(String)))
                 End If
             Next
             For Each values In cells
                 Dim added = table.NewRow()
                 For c = 0 To columns - 1
-                    added(header.GetCell(c).ToString()) = values(c)
+                    added(names(c)) = values(c)
                 Next
                 table.Rows.Add(added)
             Next
