@@ -157,9 +157,6 @@ Namespace AxMSChart20Lib
             Set(ByVal value As Integer)
                 ResizeGrid(value, ColumnCount)
                 ReDim Preserve DataGrid.RowLabels(value - 1)
-                For r = 0 To value - 1
-                    If DataGrid.RowLabels(r) Is Nothing Then DataGrid.RowLabels(r) = (r + 1).ToString
-                Next
             End Set
         End Property
 
