@@ -234,12 +234,12 @@ Public Class MainForm
 
         ' Nindex is the last row index, not the row count.
         Nindex = dv状態.Table.Rows.Count - 1    '状態数のデータ数
-        Dim buzai(Nindex) As String
+        Dim buzai(Nindex + 1) As String
         buzai(0) = dv状態(0)(0)
-        ' The last slot temporarily holds the column-0 name used in the filters. The ReDim
-        ' below clears it.
-        buzai(Nindex) = dv状態.Table.Columns(0).ColumnName
-        Dim tempFilter As String = buzai(Nindex) & "<>'" & buzai(0) & "'"
+        ' The slot after the last row's temporarily holds the column-0 name used in the
+        ' filters. The ReDim below clears it.
+        buzai(Nindex + 1) = dv状態.Table.Columns(0).ColumnName
+        Dim tempFilter As String = buzai(Nindex + 1) & "<>'" & buzai(0) & "'"
         '部材種の名前を求める
         Dim temp As String
         ' Each pass filters out every name found so far. The first remaining row gives the
@@ -251,13 +251,13 @@ Public Class MainForm
             End If
             temp = dv状態(0)(0)
             buzai(i) = temp
-            tempFilter = tempFilter & " and " & buzai(Nindex) & "<>'" & temp & "'"
+            tempFilter = tempFilter & " and " & buzai(Nindex + 1) & "<>'" & temp & "'"
         Next
         部材種別数 = i - 1
         '部材種ごとの数を求める.
         Dim JMAX(部材種別数) As Integer
         For i = 0 To 部材種別数
-            dv状態.RowFilter = buzai(Nindex) & "='" & buzai(i) & "'"
+            dv状態.RowFilter = buzai(Nindex + 1) & "='" & buzai(i) & "'"
             JMAX(i) = dv状態.Count
         Next
         '名前の抽出
@@ -1437,8 +1437,8 @@ Public Class MainForm
 
 
             ' The axis maximum keeps the two leading digits of the element count, rounded.
-            ' Example: 250 stays 250 and 1260 becomes 1300.
-            tmp1 = Math.Log10(zNindex + 1) - 1
+            ' Example: 250 stays 250 and 1260 becomes 1300; below 4 the step stays 1.
+            tmp1 = Math.Max(Math.Log10(zNindex + 1) - 1, 0)
             max = CInt(10 ^ tmp1)
             max = CInt((zNindex + 1) / max)
 

@@ -164,4 +164,18 @@ Public Class RunTests
         Assert.Equal({"1年目", "True", "False", "6"}, {form.lb_number.Text, form.年数up.Enabled.ToString(), form.年数down.Enabled.ToString(), shown.Count.ToString()})
         UI.Close(form)
     End Sub
+
+    <Fact>
+    Sub TwoMembersOfTwoKindsLoadRunAndShowTheAchievementChart()
+        Dim form = UI.Start()
+        UI.Click(form.bt_InputStrategy, Xls(Steady))
+        UI.Click(form.bt_InputRankState, Xls("部材,健全度,最悪,政策", "桁,3,3,A", "床版,2,2,B"))
+        Dim info = Field(form, "部材種情報")
+        Assert.Equal({"桁", "床版"}, info.name)
+        Assert.Equal({1, 1}, info.Amount)
+        SetConditions(form, 1, "LCC")
+        RunAndShow(form)
+        Assert.Equal({100.0, 2, 0}, {Cell(form.Chart_repair, 1, 1), Cell(form.Chart_repair, 1, 2), Cell(form.Chart_repair, 1, 3)})
+        UI.Close(form)
+    End Sub
 End Class
