@@ -126,8 +126,8 @@ Module DataModule
             .Add(New Object() {"通常予算(万円)", Budget})
             .Add(New Object() {"特別予算(万円)", SpBudget})
             .Add(New Object() {"特別期間(年)", SpTerm})
-            ' Int truncates the percentage; for example, a rate of 0.045 is stored as 4.
-            .Add(New Object() {"割引率(％)", Int(SocialRate * 100)})
+            ' The percentage keeps its fraction; for example, a rate of 0.045 is stored as 4.5.
+            .Add(New Object() {"割引率(％)", SocialRate * 100})
             .Add(New Object() {"順位付け", EstimationMethod})
         End With
 

@@ -374,7 +374,7 @@ Public Class MainForm
             lb_budget.Text = Budget.ToString & "万円"
             lb_spbudget.Text = SpBudget.ToString & "万円"
             lb_spterm.Text = SpTerm.ToString & "年間"
-            lb_rate.Text = Int(SocialRate * 100).ToString & "％"
+            lb_rate.Text = (SocialRate * 100).ToString & "％"
             lb_Method.Text = EstimationMethod & "型"
 
             優先順位の決定()            '順位付け法

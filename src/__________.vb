@@ -130,9 +130,9 @@ Public Class シミュレーション条件
         tb_budget.Text = Budget.ToString
         tb_spbudget.Text = SpBudget.ToString
         tb_spterm.Text = SpTerm.ToString
-        ' Rounding to 6 places before Int keeps float error from losing a percent: 0.29 * 100 is
-        ' 28.999999999999996, which Int alone would cut to 28. Any fraction is then dropped.
-        tmp = Int(Math.Round(SocialRate * 100, 6))
+        ' Rounding to 6 places keeps float error out of the box: 0.29 * 100 is
+        ' 28.999999999999996, shown as 29. A fraction such as 2.5 stays.
+        tmp = Math.Round(SocialRate * 100, 6)
         tb_rate.Text = tmp.ToString
 
         Select Case EstimationMethod

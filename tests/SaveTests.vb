@@ -32,7 +32,7 @@ Public Class SaveTests
                     .tb_budget.Text = "500"
                     .tb_spbudget.Text = "20"
                     .tb_spterm.Text = "2"
-                    .tb_rate.Text = "5"
+                    .tb_rate.Text = "2.5"
                     .rb_Important.Checked = True
                     UI.Click(.bt_output, path, "OK")
                     .btCancel.PerformClick()
@@ -53,8 +53,8 @@ Public Class SaveTests
                 conditions.btSelect.PerformClick()
             End Sub))
         Assert.Equal({"10", "1", "10000", "1000", "0", "4", "False"}, shownBefore)
-        Assert.Equal({"7", "3", "500", "20", "2", "5", "True"}, shownAfter)
-        Assert.Equal("重要度型", form.lb_Method.Text)
+        Assert.Equal({"7", "3", "500", "20", "2", "2.5", "True"}, shownAfter)
+        Assert.Equal({"重要度型", "2.5％"}, {form.lb_Method.Text, form.lb_rate.Text})
         UI.Close(form)
     End Sub
 
