@@ -92,7 +92,12 @@ Public Class シミュレーション条件
         Dim fileDirectory As String
 
 
-        テキストボックスから()
+        Try
+            テキストボックスから()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
 
         ' The first save after each opening builds tb条件 through Make_tb条件. Later saves pass the
         ' current fields into that table with the False flag.
@@ -145,6 +150,9 @@ Public Class シミュレーション条件
     End Sub
 
     Private Sub テキストボックスから()
+        ' Every box is converted before any setting changes, so a box that holds no number throws
+        ' here and leaves all the settings as they were.
+        Dim 変換() As Object = {CInt(tb_term.Text), CInt(tb_cycle.Text), CInt(tb_budget.Text), CInt(tb_spbudget.Text), CInt(tb_spterm.Text), CDbl(tb_rate.Text)}
 
         Term = CInt(tb_term.Text)
         Ncycle = CInt(tb_cycle.Text)
@@ -164,10 +172,17 @@ Public Class シミュレーション条件
     End Sub
 
     ''' <summary>
-    ''' btSelect has DialogResult OK, so the caller sees OK after the fields are copied.
+    ''' btSelect has DialogResult OK, so the caller sees OK after the fields are copied. A box
+    ''' that holds no number is reported, nothing is copied and the result goes back to None.
     ''' </summary>
     Private Sub 閉じる(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btSelect.Click
-        テキストボックスから()
+        Try
+            テキストボックスから()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Me.DialogResult = DialogResult.None
+            Exit Sub
+        End Try
         Me.Close()
 
     End Sub

@@ -70,11 +70,20 @@ Public Class RunTests
         Assert.Equal(2.0, members(1).LCC(1))
         Assert.Equal(3.0, members(4).LCC(1))
 
+        Dim answer = DialogResult.OK
         UI.Click(form.bt_Condition, New Action(Of Form)(
             Sub(dialog)
-                CType(dialog, シミュレーション条件).tb_term.Text = "3"
-                CType(dialog, シミュレーション条件).btCancel.PerformClick()
+                With CType(dialog, シミュレーション条件)
+                    .tb_term.Text = "3"
+                    .tb_cycle.Text = ""
+                    UI.Click(.bt_output)
+                    .btSelect.PerformClick()
+                    answer = .DialogResult
+                    .btCancel.PerformClick()
+                End With
             End Sub))
+        Assert.Equal(DialogResult.None, answer)
+        Assert.Equal(2, UI.Messages.Count)
         Assert.Equal(7, DefinitionModule.Term)
         Assert.Equal("7年", form.lb_term.Text)
         UI.Close(form)
