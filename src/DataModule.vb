@@ -8,41 +8,45 @@ Module DataModule
 
         '--データテーブルから出力用配列に値を転記する
         objExcel = CreateObject("Excel.Application")
-        objWorkbook = objExcel.Workbooks.Add
+        ' Excel is released in Finally, so a failure while filling or saving still quits it.
+        Try
+            objWorkbook = objExcel.Workbooks.Add
 
 
-        t_term = tb.Columns.Count
-        t_ncyle = tb.Rows.Count
+            t_term = tb.Columns.Count
+            t_ncyle = tb.Rows.Count
 
-        Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
+            Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
 
-        For k = 0 To t_ncyle - 1
-            For i = 0 To t_term - 1
-                vList(k, i) = tb.Rows(k).Item(i)
+            For k = 0 To t_ncyle - 1
+                For i = 0 To t_term - 1
+                    vList(k, i) = tb.Rows(k).Item(i)
+                Next
             Next
-        Next
 
-        objSheet = objWorkbook.Worksheets(1)
+            objSheet = objWorkbook.Worksheets(1)
 
-        For i = 0 To t_term - 1
-            ' Column names go across row 1, one per column.
-            objSheet.cells(i + 1)(1).Value = tb.Columns(i).ColumnName
-        Next
+            For i = 0 To t_term - 1
+                ' Column names go across row 1, one per column.
+                objSheet.cells(i + 1)(1).Value = tb.Columns(i).ColumnName
+            Next
 
-        ' Row 1 holds the column names, so data starts at A2. The Resize size must equal the array
-        ' bounds.
-        objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
+            ' Row 1 holds the column names, so data starts at A2. The Resize size must equal the array
+            ' bounds.
+            objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
 
-        objWorkbook.SaveAs(filename)
+            objWorkbook.SaveAs(filename)
 
-        '---------Excel 解放--------------
-        objSheet = Nothing
-        objWorkbook = Nothing
-        ' References are dropped and collected so the Excel process can end.
-        objExcel.Quit()
+        Finally
+            '---------Excel 解放--------------
+            objSheet = Nothing
+            objWorkbook = Nothing
+            ' References are dropped and collected so the Excel process can end.
+            objExcel.Quit()
 
-        objExcel = Nothing
-        GC.Collect()
+            objExcel = Nothing
+            GC.Collect()
+        End Try
 
 
     End Sub
@@ -54,56 +58,60 @@ Module DataModule
 
         '--データテーブルから出力用配列に値を転記する
         objExcel = CreateObject("Excel.Application")
-        objWorkbook = objExcel.Workbooks.Add
+        ' Excel is released in Finally, so a failure while filling or saving still quits it.
+        Try
+            objWorkbook = objExcel.Workbooks.Add
 
-        ' A new workbook is taken to open with three sheets. Sheets are deleted from the end so
-        ' the indices still to be deleted stay valid; for example, HowMany 1 deletes sheets 3 and
-        ' 2.
-        If HowMany < 3 Then
-            For i = 3 To HowMany + 1 Step -1
-                objWorkbook.Worksheets(i).Delete()
-            Next
-        ElseIf HowMany > 3 Then
-            For i = 4 To HowMany
-                objWorkbook.Worksheets.Add()
-            Next
-        End If
-
-        'データテーブルの数だけ、繰り返す--------------------------------
-        For j = 0 To HowMany - 1
-
-            t_term = tb(j).Columns.Count
-            t_ncyle = tb(j).Rows.Count
-
-            Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
-
-            For k = 0 To t_ncyle - 1
-                For i = 0 To t_term - 1
-                    vList(k, i) = tb(j).Rows(k).Item(i)
+            ' A new workbook is taken to open with three sheets. Sheets are deleted from the end so
+            ' the indices still to be deleted stay valid; for example, HowMany 1 deletes sheets 3 and
+            ' 2.
+            If HowMany < 3 Then
+                For i = 3 To HowMany + 1 Step -1
+                    objWorkbook.Worksheets(i).Delete()
                 Next
+            ElseIf HowMany > 3 Then
+                For i = 4 To HowMany
+                    objWorkbook.Worksheets.Add()
+                Next
+            End If
+
+            'データテーブルの数だけ、繰り返す--------------------------------
+            For j = 0 To HowMany - 1
+
+                t_term = tb(j).Columns.Count
+                t_ncyle = tb(j).Rows.Count
+
+                Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
+
+                For k = 0 To t_ncyle - 1
+                    For i = 0 To t_term - 1
+                        vList(k, i) = tb(j).Rows(k).Item(i)
+                    Next
+                Next
+
+                objSheet = objWorkbook.Worksheets(j + 1)
+
+
+                objSheet.name = Name(j)
+
+                For i = 0 To t_term - 1
+                    objSheet.cells(i + 1)(1).Value = tb(j).Columns(i).ColumnName
+                Next
+
+                objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
             Next
 
-            objSheet = objWorkbook.Worksheets(j + 1)
+            objWorkbook.SaveAs(filename)
 
+        Finally
+            '---------Excel 解放--------------
+            objSheet = Nothing
+            objWorkbook = Nothing
+            objExcel.Quit()
 
-            objSheet.name = Name(j)
-
-            For i = 0 To t_term - 1
-                objSheet.cells(i + 1)(1).Value = tb(j).Columns(i).ColumnName
-            Next
-
-            objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
-        Next
-
-        objWorkbook.SaveAs(filename)
-
-        '---------Excel 解放--------------
-        objSheet = Nothing
-        objWorkbook = Nothing
-        objExcel.Quit()
-
-        objExcel = Nothing
-        GC.Collect()
+            objExcel = Nothing
+            GC.Collect()
+        End Try
 
 
     End Sub
