@@ -67,8 +67,7 @@ Public Class RunTests
         Assert.Equal({"7年", "1万円", "重要度型"}, {form.lb_term.Text, form.lb_budget.Text, form.lb_Method.Text})
         Assert.True(form.bt_Calculation.Enabled)
         Dim members = CType(Field(form, "elem"), MySpace.buzai())
-        Assert.Equal(2.0, members(1).LCC(1))
-        Assert.Equal(3.0, members(4).LCC(1))
+        Assert.Equal({3.0, 2.0, 3.0}, {members(0).LCC(0), members(1).LCC(1), members(4).LCC(1)})
 
         Dim answer = DialogResult.OK
         UI.Click(form.bt_Condition, New Action(Of Form)(
