@@ -1437,8 +1437,9 @@ Public Class MainForm
 
 
             ' The axis maximum keeps the two leading digits of the element count, rounded.
-            ' Example: 250 stays 250 and 1260 becomes 1300; below 4 the step stays 1.
-            tmp1 = Math.Max(Math.Log10(zNindex + 1) - 1, 0)
+            ' Example: 250 stays 250, 740 stays 740 and 1260 becomes 1300; below 100 the step
+            ' stays 1.
+            tmp1 = Math.Max(Int(Math.Log10(zNindex + 1)) - 1, 0)
             max = CInt(10 ^ tmp1)
             max = CInt((zNindex + 1) / max)
 
