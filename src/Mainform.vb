@@ -1377,9 +1377,9 @@ Public Class MainForm
         'グラフ描く
         With Chart_repair
 
-            ' Chart type, labels, colours and the percent axis are set once per form. Later
-            ' calls only write new data.
-            If bl達成グラフ = False Then
+            ' Chart type, labels, colours and the percent axis are set once per form, and again
+            ' when the number of years changes. Other calls only write new data.
+            If bl達成グラフ = False Or .RowCount <> zTerm Then
 
                 .chartType = MSChart20Lib.VtChChartType.VtChChartType2dCombination
                 .SeriesType = MSChart20Lib.VtChSeriesType.VtChSeriesType2dLine
@@ -1460,6 +1460,8 @@ Public Class MainForm
         DG優先順位.DataSource = dv優先順位
         dv優先順位.RowFilter = 年度項目 & "='1'"
         優先year = 1
+        lb_number.Text = 優先year.ToString & "年目"
+        年数up.Enabled = True
         年数down.Enabled = False
         dv優先順位.RowFilter = 年度項目 & "='" & 優先year.ToString & "'"
     End Sub

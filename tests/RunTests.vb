@@ -13,11 +13,12 @@ Friend Module Steps
         Return form
     End Function
 
-    ''' <summary>Ten years, two trials, the given budget (万円) and ranking, then 決定.</summary>
-    Friend Sub SetConditions(ByVal form As MainForm, ByVal budget As Integer, ByVal method As String)
+    ''' <summary>The given years (ten unless said), two trials, the given budget (万円) and ranking, then 決定.</summary>
+    Friend Sub SetConditions(ByVal form As MainForm, ByVal budget As Integer, ByVal method As String, Optional ByVal term As Integer = 10)
         UI.Click(form.bt_Condition, New Action(Of Form)(
             Sub(dialog)
                 Dim conditions = CType(dialog, シミュレーション条件)
+                conditions.tb_term.Text = term.ToString()
                 conditions.tb_cycle.Text = "2"
                 conditions.tb_budget.Text = budget.ToString()
                 conditions.rb_Important.Checked = (method = "重要度")
@@ -170,6 +171,14 @@ Public Class RunTests
             UI.Click(form.年数down)
         Next
         Assert.Equal({"1年目", "True", "False", "6"}, {form.lb_number.Text, form.年数up.Enabled.ToString(), form.年数down.Enabled.ToString(), shown.Count.ToString()})
+
+        For clicks = 1 To 4
+            UI.Click(form.年数up)
+        Next
+        form.TabControl1.SelectedTab = form.TabPage1
+        SetConditions(form, 1, "LCC", 5)
+        RunAndShow(form, "OK")
+        Assert.Equal({"1年目", "True", "False", "5"}, {form.lb_number.Text, form.年数up.Enabled.ToString(), form.年数down.Enabled.ToString(), form.Chart_repair.RowCount.ToString()})
         UI.Close(form)
     End Sub
 
