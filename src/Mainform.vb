@@ -1528,6 +1528,9 @@ Public Class MainForm
                 .Item(i).BackColor = SystemColors.ScrollBar
             Next
         End With
+        ' 新規結果出力 draws the last run's tables with the current members and settings, so once
+        ' an earlier step is taken again it waits for the next run.
+        If index < 4 Then bt_NewOutput.Enabled = False
         ' The condition panel is shown from step 3 on.
         If index < 3 Then
             pl条件設定.Visible = False

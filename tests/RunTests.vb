@@ -177,6 +177,7 @@ Public Class RunTests
         Next
         form.TabControl1.SelectedTab = form.TabPage1
         SetConditions(form, 1, "LCC", 5)
+        Assert.False(form.bt_NewOutput.Enabled)
         RunAndShow(form, "OK")
         Assert.Equal({"1年目", "True", "False", "5"}, {form.lb_number.Text, form.年数up.Enabled.ToString(), form.年数down.Enabled.ToString(), form.Chart_repair.RowCount.ToString()})
         UI.Close(form)
