@@ -255,14 +255,14 @@ Public Class MainForm
         Next
         部材種別数 = i - 1
         '部材種ごとの数を求める.
-        Dim JMAX(部材種別数) As Integer
+        Dim amt(部材種別数) As Integer
         For i = 0 To 部材種別数
             dv状態.RowFilter = buzai(Nindex + 1) & "='" & buzai(i) & "'"
-            JMAX(i) = dv状態.Count
+            amt(i) = dv状態.Count
         Next
         '名前の抽出
         Dim name(部材種別数) As String
-        Dim amt(部材種別数) As Integer
+        Dim JMAX(部材種別数) As Integer
         For i = 0 To 部材種別数
             name(i) = buzai(i)
         Next
@@ -270,7 +270,7 @@ Public Class MainForm
         ReDim buzai(部材種別数)
 
         部材種情報.name = name
-        部材種情報.Amount = JMAX
+        部材種情報.Amount = amt
 
         '対策工法数を求める
         tempFilter = dv政策.Table.Columns(0).ColumnName
@@ -286,10 +286,10 @@ Public Class MainForm
             End If
             ' There is one policy row per state, so JMAX is the last state index. Example: 5
             ' rows give states 0 to 4.
-            amt(i) = dv政策.Count - 1
+            JMAX(i) = dv政策.Count - 1
         Next
         部材種情報.method = buzai
-        部材種情報.JMAX = amt
+        部材種情報.JMAX = JMAX
         健全度 = 部材種情報.JMAX(0)
 
         For i = 1 To 部材種別数
@@ -1069,15 +1069,15 @@ Public Class MainForm
             z部材種別数 = .Rows.Count - startnum - 1
         End With
 
-        Dim amtbuse(z部材種別数) As Integer
         Dim JMAXbuze(z部材種別数) As Integer
+        Dim amtbuze(z部材種別数) As Integer
         Dim namebuze(z部材種別数) As String
 
         With tb
             For i = startnum To .Rows.Count - 1
                 namebuze(i - startnum) = .Rows(i)(0)
-                amtbuse(i - startnum) = .Rows(i)(1) - 1
-                JMAXbuze(i - startnum) = .Rows(i)(2)
+                JMAXbuze(i - startnum) = .Rows(i)(1) - 1
+                amtbuze(i - startnum) = .Rows(i)(2)
             Next
         End With
 
@@ -1085,12 +1085,12 @@ Public Class MainForm
         zNindex = 0
         For i = 0 To z部材種別数
             ' Here zNindex is the total number of elements summed over kinds.
-            zNindex = zNindex + JMAXbuze(i)
+            zNindex = zNindex + amtbuze(i)
         Next
 
         z部材種情報.name = namebuze
-        z部材種情報.JMAX = amtbuse
-        z部材種情報.Amount = JMAXbuze
+        z部材種情報.JMAX = JMAXbuze
+        z部材種情報.Amount = amtbuze
     End Sub
 
     Private Sub chartform(ByRef chart As AxMSChart20Lib.AxMSChart, ByVal tabletitle As String, _
