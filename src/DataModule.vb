@@ -3,7 +3,7 @@ Module DataModule
     '外部出力---------------------------------------
     Public Sub xls_from_table(ByVal filename As String, ByVal tb As System.Data.DataTable)
         Dim objExcel, objWorkbook, objSheet As Object
-        Dim t_term, t_ncyle, k, i As Integer
+        Dim t_columns, t_rows, k, i As Integer
 
 
         '--データテーブルから出力用配列に値を転記する
@@ -13,27 +13,27 @@ Module DataModule
             objWorkbook = objExcel.Workbooks.Add
 
 
-            t_term = tb.Columns.Count
-            t_ncyle = tb.Rows.Count
+            t_columns = tb.Columns.Count
+            t_rows = tb.Rows.Count
 
-            Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
+            Dim vList(0 To t_rows - 1, 0 To t_columns - 1) As Object '出力リストの型
 
-            For k = 0 To t_ncyle - 1
-                For i = 0 To t_term - 1
+            For k = 0 To t_rows - 1
+                For i = 0 To t_columns - 1
                     vList(k, i) = tb.Rows(k).Item(i)
                 Next
             Next
 
             objSheet = objWorkbook.Worksheets(1)
 
-            For i = 0 To t_term - 1
+            For i = 0 To t_columns - 1
                 ' Column names go across row 1, one per column.
                 objSheet.cells(i + 1)(1).Value = tb.Columns(i).ColumnName
             Next
 
             ' Row 1 holds the column names, so data starts at A2. The Resize size must equal the array
             ' bounds.
-            objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
+            objSheet.Range("A2").Resize(t_rows, t_columns).Value = vList
 
             objWorkbook.SaveAs(filename)
 
@@ -53,7 +53,7 @@ Module DataModule
     'データテーブルの配列　を　エクセルシート　に出力---------------------------------------
     Public Sub xls_from_table_adding_sheet(ByVal filename As String, ByVal tb() As System.Data.DataTable, ByVal Name() As String, ByVal HowMany As Integer)
         Dim objExcel, objWorkbook, objSheet As Object
-        Dim t_term, t_ncyle, k, i, j As Integer
+        Dim t_columns, t_rows, k, i, j As Integer
 
 
         '--データテーブルから出力用配列に値を転記する
@@ -78,13 +78,13 @@ Module DataModule
             'データテーブルの数だけ、繰り返す--------------------------------
             For j = 0 To HowMany - 1
 
-                t_term = tb(j).Columns.Count
-                t_ncyle = tb(j).Rows.Count
+                t_columns = tb(j).Columns.Count
+                t_rows = tb(j).Rows.Count
 
-                Dim vList(0 To t_ncyle - 1, 0 To t_term - 1) As Object '出力リストの型
+                Dim vList(0 To t_rows - 1, 0 To t_columns - 1) As Object '出力リストの型
 
-                For k = 0 To t_ncyle - 1
-                    For i = 0 To t_term - 1
+                For k = 0 To t_rows - 1
+                    For i = 0 To t_columns - 1
                         vList(k, i) = tb(j).Rows(k).Item(i)
                     Next
                 Next
@@ -94,11 +94,11 @@ Module DataModule
 
                 objSheet.name = Name(j)
 
-                For i = 0 To t_term - 1
+                For i = 0 To t_columns - 1
                     objSheet.cells(i + 1)(1).Value = tb(j).Columns(i).ColumnName
                 Next
 
-                objSheet.Range("A2").Resize(t_ncyle, t_term).Value = vList
+                objSheet.Range("A2").Resize(t_rows, t_columns).Value = vList
             Next
 
             objWorkbook.SaveAs(filename)
