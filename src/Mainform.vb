@@ -349,7 +349,7 @@ Public Class MainForm
             elem(i).prob = i1
 
             For j = 0 To 部材種情報.JMAX(i1)
-                elem(i).補修name(j) = dv政策(j)(3)
+                elem(i).補修name(j) = dv政策(j)(対策工法列)
                 elem(i).cost(j) = dv政策(j)(4)
                 ' Sheet state numbers are 1-based and are stored 0-based.
                 elem(i)(j) = dv政策(j)(5) - 1
@@ -1058,15 +1058,12 @@ Public Class MainForm
     Private Sub OldDataInput(ByVal tb As DataTable)
         '部材種名はtbの8行目以降に入っている。
 
-        Dim startnum As Integer
         Dim i As Integer
         'まず読み込むために必要な条件を読み込む
         CommonCondition(tb, zTerm, zNcycle, zBudget, zSpBudget, zSpTerm, zSocialRate, zEstimationMethod, True)
 
-        startnum = 8
-
         With tb
-            z部材種別数 = .Rows.Count - startnum - 1
+            z部材種別数 = .Rows.Count - 対象部材行 - 1
         End With
 
         Dim JMAXbuze(z部材種別数) As Integer
@@ -1074,10 +1071,10 @@ Public Class MainForm
         Dim namebuze(z部材種別数) As String
 
         With tb
-            For i = startnum To .Rows.Count - 1
-                namebuze(i - startnum) = .Rows(i)(0)
-                JMAXbuze(i - startnum) = .Rows(i)(1) - 1
-                amtbuze(i - startnum) = .Rows(i)(2)
+            For i = 対象部材行 To .Rows.Count - 1
+                namebuze(i - 対象部材行) = .Rows(i)(0)
+                JMAXbuze(i - 対象部材行) = .Rows(i)(1) - 1
+                amtbuze(i - 対象部材行) = .Rows(i)(2)
             Next
         End With
 
