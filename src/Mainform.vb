@@ -747,9 +747,6 @@ Public Class MainForm
 
         Dim i, j As Integer
         Dim cost1 As Double
-        Dim yosan As Double
-
-        yosan = 予算            '予算を控えておく
 
         実施数 = 0
         For j = 0 To 候補数 - 1
@@ -788,7 +785,6 @@ Public Class MainForm
         temprow("工法") = temp.補修name(temp.rank)
         temprow("費用") = 費用
 
-        temp = Nothing
         tb優先順位.Rows.Add(temprow)
     End Sub
 
@@ -898,12 +894,7 @@ Public Class MainForm
 
     Private Sub シミュレーション結果保存()
         Dim sPath As String
-        Dim sDS As New DataSet
         Dim tb(Nsheet - 1) As DataTable
-        Dim i As Integer
-        For i = 0 To Nsheet - 1
-            tb(i) = New DataTable
-        Next
 
         sPath = Directory.GetCurrentDirectory()
         With SaveFileDialog1
@@ -944,7 +935,6 @@ Public Class MainForm
         z部材種情報 = 部材種情報
         z部材種別数 = 部材種別数
         zNindex = Nindex
-        z健全度分布 = New DataTable
         z健全度分布 = tb健全度分布
         描画(tb条件, tb健全度分布, tb費用分布, tb達成度, tb優先順位)
     End Sub
@@ -1010,7 +1000,6 @@ Public Class MainForm
         End Try
         With myDS
             OldDataInput(.Tables("条件設定"))
-            z健全度分布 = New DataTable
             z健全度分布 = .Tables("健全度分布")
             描画(.Tables("条件設定"), .Tables("健全度分布"), .Tables("費用分布"), .Tables("補修政策達成度"), .Tables("優先順位"))
         End With
@@ -1094,26 +1083,24 @@ Public Class MainForm
     ByVal Xtitle As String, ByVal Ytitle As String)
         'graphの様式
         Dim R1 As Integer
-        Dim temp As AxMSChart20Lib.AxMSChart
-        temp = chart
-        With temp.Title
+        With chart.Title
             .Text = tabletitle
             .TextLayout.HorzAlignment = MSChart20Lib.VtHorizontalAlignment.VtHorizontalAlignmentCenter
             .VtFont.Size = 20
         End With
         ' Only every tenth row gets a label, showing year R1 − 1. Example: rows 11 and 21 show
         ' 10 and 20. Row 1 keeps its existing label.
-        For R1 = 1 To temp.RowCount
+        For R1 = 1 To chart.RowCount
             If R1 Mod 10 = 1 Then
                 If R1 <> 1 Then
-                    temp.DataGrid.RowLabel(R1, 1) = (R1 - 1).ToString
+                    chart.DataGrid.RowLabel(R1, 1) = (R1 - 1).ToString
                 End If
             Else
-                temp.DataGrid.RowLabel(R1, 1) = ""
+                chart.DataGrid.RowLabel(R1, 1) = ""
             End If
         Next
 
-        With temp.Plot
+        With chart.Plot
             With .Axis(MSChart20Lib.VtChAxisId.VtChAxisIdX).AxisTitle
                 .Text = Xtitle           ' X 軸のタイトルを設定します。
                 .VtFont.Size = 14

@@ -78,7 +78,6 @@ Public Class シミュレーション条件
             Exit Sub
         End Try
 
-        tb条件 = New DataTable
         tb条件 = excelDataSet.Tables(0)
 
         ' Reached only when Fill succeeded. On error the settings stay as they were.
@@ -128,8 +127,6 @@ Public Class シミュレーション条件
     End Sub
 
     Private Sub テキストボックスへ()
-        Dim tmp As Double
-
         tb_term.Text = Term.ToString
         tb_cycle.Text = Ncycle.ToString
         tb_budget.Text = Budget.ToString
@@ -137,8 +134,7 @@ Public Class シミュレーション条件
         tb_spterm.Text = SpTerm.ToString
         ' Rounding to 6 places keeps float error out of the box: 0.29 * 100 is
         ' 28.999999999999996, shown as 29. A fraction such as 2.5 stays.
-        tmp = Math.Round(SocialRate * 100, 6)
-        tb_rate.Text = tmp.ToString
+        tb_rate.Text = Math.Round(SocialRate * 100, 6).ToString
 
         Select Case EstimationMethod
             Case "LCC"
