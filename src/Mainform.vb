@@ -387,7 +387,7 @@ Public Class MainForm
 
     Private Sub 優先順位の決定()
 
-        Dim i, j, j2, k, minj As Integer
+        Dim i, j, j2, k, 最大値 As Integer
         Dim filter As String
         Dim LCC As Double()
         Dim LCC_tmp As Double()
@@ -445,7 +445,7 @@ Public Class MainForm
             ' lowest score is 1. Example: base 5 and value 2 give 4.
             filter = dv政策.Table.Columns(2).ColumnName
             dv政策.Sort = filter & " DESC"
-            minj = dv政策(0)(2)   'A^の最大値
+            最大値 = dv政策(0)(2)   'A^の最大値
             dv政策.Sort = ""
             For i = 0 To Nindex
                 With elem(i)
@@ -454,7 +454,7 @@ Public Class MainForm
                     ' Only states below MAXJ get a score, because elements at MAXJ are placed
                     ' ahead of the sort in 優先順位付け.
                     For k = 0 To .MAXJ - 1
-                        .LCC(k) = minj - dv政策(k)(2) + 1
+                        .LCC(k) = 最大値 - dv政策(k)(2) + 1
                     Next
                 End With
             Next
@@ -1324,7 +1324,7 @@ Public Class MainForm
     End Sub
 
     Private Sub 達成度グラフ(ByVal tb As DataTable)
-        Dim max, j, i, tmp1 As Integer
+        Dim max, j, i, exponent As Integer
         Dim kasyo(zTerm, 1) As Integer
         Dim rate(zTerm) As Double
         Dim zitu_sum(zTerm), gj_sum(zTerm) As Integer
@@ -1423,14 +1423,14 @@ Public Class MainForm
             ' The axis maximum keeps the two leading digits of the element count, rounded.
             ' Example: 250 stays 250, 740 stays 740 and 1260 becomes 1300; below 100 the step
             ' stays 1.
-            tmp1 = Math.Max(Int(Math.Log10(zNindex + 1)) - 1, 0)
-            max = CInt(10 ^ tmp1)
+            exponent = Math.Max(Int(Math.Log10(zNindex + 1)) - 1, 0)
+            max = CInt(10 ^ exponent)
             max = CInt((zNindex + 1) / max)
 
             '箇所数の軸
             With .Plot.Axis(MSChart20Lib.VtChAxisId.VtChAxisIdY).ValueScale
                 .Auto = False
-                .Maximum = CInt(max * 10 ^ tmp1)       '書き込み全体の目盛り
+                .Maximum = CInt(max * 10 ^ exponent)       '書き込み全体の目盛り
                 .MajorDivision = 10
             End With
 
